@@ -7,7 +7,7 @@ Public Class WshShell
         {"HKCU", "HKEY_CURRENT_USER"}, {"HKLM", "HKEY_LOCAL_MACHINE"}, {"HKCR", "HKEY_CLASSES_ROOT"}}
 
     'schrijft de waarde in het register van de gebruiker: root\sleutel\naam
-    Public Sub RegWrite(name As String, value As Object, Optional type As String = "REG_SZ")
+    Public Sub RegWrite(name As String, value As Object, type As String)
         Dim root = name.Substring(0, name.IndexOf("\"c))
         Dim last = name.LastIndexOf("\"c)
         Dim key = If(Roots.ContainsKey(root), Roots(root), root) & name.Substring(root.Length, last - root.Length)
