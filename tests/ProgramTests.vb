@@ -29,7 +29,7 @@ Public Class ProgramTests
         info.EnvironmentVariables("http_proxy") = Stand.Proxy
         info.EnvironmentVariables("appdata") = Appdata
         info.EnvironmentVariables("HOME") = Appdata
-        info.EnvironmentVariables("PATH") = Path.GetFullPath(Path.Combine(StandIns.Here, "..", "..", "..", "..", "stubs")) & ":" & Environment.GetEnvironmentVariable("PATH")
+        info.EnvironmentVariables("PATH") = StandIns.Stubs & ":" & Environment.GetEnvironmentVariable("PATH")
         info.EnvironmentVariables("MONO_IOMAP") = "all"
         Using started = Process.Start(info)
             Try

@@ -6,6 +6,7 @@ Public Class StandIns
     Implements IDisposable
 
     Public Shared ReadOnly Here As String = AppDomain.CurrentDomain.BaseDirectory
+    Public Shared ReadOnly Stubs As String = Path.GetFullPath(Path.Combine(Here, "..", "..", "..", "..", "stubs"))
     Public ReadOnly Served As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
     Public ReadOnly Proxy As String
     Private ReadOnly Server As Process
@@ -18,7 +19,7 @@ Public Class StandIns
         listener.Start()
         Dim port = CType(listener.LocalEndpoint, Net.IPEndPoint).Port
         listener.Stop()
-        Server = Process.Start(New ProcessStartInfo("python3", """" & Path.Combine(Here, "..", "..", "..", "..", "stubs", "server.py") & """ " & port & " """ & Served & """") With {.UseShellExecute = False})
+        Server = Process.Start(New ProcessStartInfo("python3", """" & Path.Combine(Stubs, "server.py") & """ " & port & " """ & Served & """") With {.UseShellExecute = False})
         Proxy = "http://127.0.0.1:" & port
         Net.WebRequest.DefaultWebProxy = New Net.WebProxy(Proxy)
         For i = 1 To 100
