@@ -121,9 +121,14 @@ Public Class Form1
         End Try
 
         'download updater naar folder
-        Dim WC As New System.Net.WebClient
-        WC.DownloadFile("http://thuiswerken.school.example/AutoUpdater.exe", dir & "\Autoupdater.exe")
-        WC.Dispose()
+        Try
+            Using WC As New System.Net.WebClient
+                WC.DownloadFile("http://thuiswerken.school.example/AutoUpdater.exe", dir & "\Autoupdater.exe")
+            End Using
+        Catch ex As Exception
+            MessageBox.Show("Fout opgetreden met downloaden van de Autoupdate" & vbCr & "Controleer uw internet verbinding." & vbCr & "Neem anders contact op met Systeembeheer", "www.school.example", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End Try
         Dim Startinfo As New System.Diagnostics.ProcessStartInfo()
         Dim versie
         versie = Application.ExecutablePath

@@ -6,6 +6,7 @@ Module Module1
     Public Function bestaatregkey(ByVal regkey As String)
         Dim valreg
         valreg = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(regkey, True)
+        If valreg IsNot Nothing Then valreg.Close()
         Return valreg
 
     End Function
