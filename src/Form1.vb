@@ -34,9 +34,9 @@ Public Class Form1
         status.Visible = True
 
         'versie controle
-        Dim versie
-        versie = Application.ExecutablePath
-        Dim huidige = GetFileVersion(versie).ToString
+        Dim programmapad
+        programmapad = Application.ExecutablePath
+        Dim huidige = GetFileVersion(programmapad).ToString
         hverlabel.Text = "versie: " & huidige
         hverlabel.Visible = True
         'controle op update
@@ -130,10 +130,10 @@ Public Class Form1
             Exit Sub
         End Try
         Dim Startinfo As New System.Diagnostics.ProcessStartInfo()
-        Dim versie
-        versie = Application.ExecutablePath
+        Dim programmapad
+        programmapad = Application.ExecutablePath
         Startinfo.FileName = dir & "\Autoupdater.exe"
-        Startinfo.Arguments = """" & versie & """"
+        Startinfo.Arguments = """" & programmapad & """"
         Process.Start(Startinfo)
         End
     End Sub
